@@ -350,7 +350,7 @@ Partial Public Class mainSUR
         Me.Refresh()
     End Sub
 
-    Private Sub ZuluToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ZuluToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ZuluToolStripMenuItem.Click
         Dim hourStr As String
         Dim min As String
         Dim sec As String
@@ -395,7 +395,7 @@ Partial Public Class mainSUR
         Me.Refresh()
     End Sub
 
-    Private Sub RestoreFactoryDefaultsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub RestoreFactoryDefaultsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RestoreFactoryDefaultsToolStripMenuItem.Click
         If SURstatus = "Connected" Then 'don't allow od SURT is not connected
             If MsgBox("Reset miniSURT to Factory Defaults?", MsgBoxStyle.OkCancel) = MsgBoxResult.Cancel Then Exit Sub
             Me.Cursor = Cursors.WaitCursor
@@ -410,7 +410,7 @@ Partial Public Class mainSUR
         Me.Refresh()
     End Sub
 
-    Private Sub DownloadDataToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub DownloadDataToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DownloadStripMenuItem.Click
         Dim instring As String
         Dim atEnd As Boolean
         Dim filename As String
@@ -531,7 +531,7 @@ Partial Public Class mainSUR
         ToolStripStatusSUR.Text = SURstatus
     End Sub
 
-    Private Sub EraseSURMemoryToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub EraseSURMemoryToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SUReraseStripMenuItem.Click
         Dim retVal As String
         If SURstatus = "Connected" Then 'don't allow od SURT is not connected
             ' Only the exact reply YES goes ahead. Cancelling the box returns an empty string,

@@ -6,7 +6,7 @@ Partial Public Class mainSUR
     Inherits System.Windows.Forms.Form
 
 
-    Private Sub SRdownloadStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub SRdownloadStripMenuItem_Click(sender As Object, e As EventArgs) Handles SRdownloadStripMenuItem.Click
         Dim line = ""
         Dim FDline = ""
         Dim i, t As Integer
@@ -260,7 +260,7 @@ Partial Public Class mainSUR
 
     End Sub
 
-    Private Sub FreqTolLabel_Click(sender As Object, e As EventArgs)
+    Private Sub FreqTolLabel_Click(sender As Object, e As EventArgs) Handles FreqTolLabel.Click
 
         If SURstatus <> "Connected" Then
             MsgBox("'Connect' miniSURT before proceding")
@@ -289,7 +289,7 @@ Partial Public Class mainSUR
                     If SURstatus <> "Error" Then
 
                         SURfreqTol = Convert.ToInt16(Mid(hexStr, 4, 2), 16)
-                        EEimage(1) = SURfreqTol
+                        EEimage(EE_FQTOL) = SURfreqTol
                         FreqTolLabel.Text = Str(SURfreqTol)
                     End If
                 End If
@@ -307,7 +307,7 @@ Partial Public Class mainSUR
     ''' <summary>
     ''' The five ignore handlers differ only in their mask: ACT 1, SR2 4, SR6 16, SR8 32, OPx 64.
     ''' </summary>
-    Private Sub CB_SR2_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub CB_SR2_CheckedChanged(sender As Object, e As EventArgs) Handles CB_SR2.CheckedChanged
         Dim hexStr As String
 
         ' While ProgChecking is set, toggling the box writes nothing to the receiver.
@@ -354,7 +354,7 @@ Partial Public Class mainSUR
         End If
     End Sub
 
-    Private Sub CB_SR6_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub CB_SR6_CheckedChanged(sender As Object, e As EventArgs) Handles CB_SR6.CheckedChanged
         Dim hexStr As String
 
         If Not ProgChecking Then
@@ -394,7 +394,7 @@ Partial Public Class mainSUR
         End If
     End Sub
 
-    Private Sub CB_SR8_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub CB_SR8_CheckedChanged(sender As Object, e As EventArgs) Handles CB_SR8.CheckedChanged
         Dim hexStr As String
         If Not ProgChecking Then
 
@@ -433,7 +433,7 @@ Partial Public Class mainSUR
         End If
     End Sub
 
-    Private Sub CB_OPx_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub CB_OPx_CheckedChanged(sender As Object, e As EventArgs) Handles CB_OPx.CheckedChanged
         Dim hexStr As String
         If Not ProgChecking Then
 
@@ -472,7 +472,7 @@ Partial Public Class mainSUR
         End If
     End Sub
 
-    Private Sub CB_ACT_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub CB_ACT_CheckedChanged(sender As Object, e As EventArgs) Handles CB_ACT.CheckedChanged
         Dim hexStr As String
         If Not ProgChecking Then
 
@@ -511,7 +511,7 @@ Partial Public Class mainSUR
         End If
     End Sub
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs)
+    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
 
         Dim ans As Int16
 

@@ -1,0 +1,11 @@
+Public Class About
+
+    Private Sub About_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ProductLabel.Text = My.Application.Info.ProductName & " " & My.Application.Info.Version.ToString()
+    End Sub
+
+    Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
+        Me.Close()
+    End Sub
+
+End Class

@@ -1,0 +1,95 @@
+Imports System.IO
+Imports System.Reflection
+
+''' <summary>The rules, branches and error paths that the jobs rest on.</summary>
+Public Class RuleTests
+
+    <Fact>
+    Sub SrDownloadDecodesEachCodeType()
+        Dim form As mainSUR = Connected()
+        Dim csv As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+        Press("Yes")
+        ChooseFile(csv)
+        form.SRdownloadStripMenuItem.PerformClick()
+        Assert.Equal({"SUR1234,2,08:10:26,12/14/26,76.0,1,3,5,3,6",
+                      "SUR1234,3,08:45:39,12/14/26,76.0,1,517,,3,9",
+                      "SUR1234,4,08:20:52,12/14/26,80.0,3,65535,258,3,12",
+                      "SUR1234,5,08:55:05,12/14/26,81.0,6,52,18,1,15",
+                      "SUR1234,6,08:30:18,12/14/26,82.0,7,,42,0,18"}, File.ReadAllLines(csv).Skip(2).Take(5))
+    End Sub
+
+    <Fact>
+    Sub SrDownloadAddsTheLastColumnForSoftware35Only()
+        Dim form As mainSUR = Connected("SUR77 v2.10 $34" & vbLf & "0409000012162633500102FFFF" & vbLf)
+        Dim csv As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+        Press("Yes")
+        ChooseFile(csv)
+        form.SRdownloadStripMenuItem.PerformClick()
+        Assert.Equal({"SUR77,4,09:00:00,12/16/26,80.0,3,65535,258,3"}, File.ReadAllLines(csv).Skip(1))
+    End Sub
+
+    <Fact>
+    Sub CloneRefusesAnotherVersionAndAnotherFile()
+        Dim form As mainSUR = Connected()
+        Dim image As String = Path.GetTempFileName()
+        File.WriteAllLines(image, {"[EEPROM]", "[SUR9]", "000: 22 05 ", "010: 00 ", "020: 00 ", "030: 00 "})
+        ChooseFile(image)
+        Press("Yes")
+        form.OpenToolStripMenuItem.PerformClick()
+        Assert.Equal("Version numbers do not match!", Messages.Last())
+        File.WriteAllLines(image, {"[EEPROM1]", "[SUR9]", "000: 21 05 ", "010: 00 ", "020: 00 ", "030: 00 "})
+        ChooseFile(image)
+        form.OpenToolStripMenuItem.PerformClick()
+        Assert.Equal("Invalid EEPROM image file", Messages.Last())
+        Assert.Equal(0, UnitByte(1))
+    End Sub
+
+    <Fact>
+    Sub LastChannelIsCappedAtF()
+        Dim form As mainSUR = Connected()
+        Answer(Sub(dialog As NumOfChDialog)
+                   dialog.NumChNumericUpDown.Value = 20
+                   Press(dialog, "OK")
+               End Sub)
+        ClickOn(form.LastChLabel)
+        Assert.Equal(15, UnitByte(&H18))
+        Assert.Equal("15", form.LastChLabel.Text)
+    End Sub
+
+    <Fact>
+    Sub EraseNeedsYesInCapitals()
+        Dim form As mainSUR = Connected()
+        TypeIntoInputBox("yes")
+        form.SUReraseStripMenuItem.PerformClick()
+        Assert.StartsWith("Memory Erase Failed", Messages.Last())
+        Assert.Equal("Records:18", UnitSays("v").Split(" "c).Last())
+    End Sub
+
+    <Fact>
+    Sub EveryDeviceJobWaitsForAConnection()
+        Dim form As mainSUR = StartForm()
+        For Each target As Control In {form.F0Label, form.G1Label, form.T2Label, form.T3Label, form.LastChLabel, form.FreqTolLabel}
+            ClickOn(target)
+        Next
+        For Each item As ToolStripMenuItem In {form.SaveToolStripMenuItem, form.OpenToolStripMenuItem, form.DownloadStripMenuItem, form.SRdownloadStripMenuItem,
+                                               form.SetSURTimeToolStripMenuItem, form.ZuluToolStripMenuItem, form.SUReraseStripMenuItem, form.RestoreFactoryDefaultsToolStripMenuItem}
+            item.PerformClick()
+        Next
+        For Each button As Button In {form.ReadButton, form.WriteButton, form.DebugOnButton}
+            button.PerformClick()
+        Next
+        Assert.Equal(Enumerable.Repeat("'Connect' miniSURT before proceding", 17), Messages)
+        Assert.Equal("Records:18", UnitSays("v").Split(" "c).Last())
+    End Sub
+
+    <Fact>
+    Sub LostLinkSetsError()
+        Dim form As mainSUR = Connected()
+        Dim port As BtlePort = GetType(mainSUR).GetProperty("serialPort", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(form)
+        port.Close()
+        form.ReadButton.PerformClick()
+        Assert.Equal("Error", form.ToolStripStatusSUR.Text)
+        Assert.Equal("", form.SURoutputText.Text)
+    End Sub
+
+End Class
