@@ -230,17 +230,15 @@ Public Class JobTests
         UnitSays("t120000010101")
         Press("OK")
         form.SetSURTimeToolStripMenuItem.PerformClick()
-        Assert.Equal(DateTime.Now.ToString("HH:mm MM/dd/yy", CultureInfo.InvariantCulture), UnitClock())
+        Assert.InRange((DateTime.Now - UnitClock()).TotalSeconds, -1, 5)
         UnitSays("t120000010101")
         Press("OK")
         form.ZuluToolStripMenuItem.PerformClick()
-        Assert.Equal(DateTime.UtcNow.ToString("HH:mm MM/dd/yy", CultureInfo.InvariantCulture), UnitClock())
+        Assert.InRange((DateTime.UtcNow - UnitClock()).TotalSeconds, -1, 5)
     End Sub
 
-    ''' <summary>The unit's clock to the minute.</summary>
-    Private Function UnitClock() As String
-        Dim clock As String = UnitSays(vbCr)
-        Return Left(clock, 5) & Mid(clock, 9)
+    Private Function UnitClock() As DateTime
+        Return DateTime.ParseExact(UnitSays(vbCr), "HH:mm:ss MM/dd/yy", CultureInfo.InvariantCulture)
     End Function
 
     <Fact>
