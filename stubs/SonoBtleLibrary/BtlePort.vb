@@ -1,11 +1,6 @@
 ' Stand-in for the maker's SonoBtleLibrary and for the miniSURT receiver behind it, which can't be
 ' had here. BtlePort holds only the members that miniSURsoft calls; SimulatedUnit is the one unit in
 ' reach and computes every reply from its own state, as shared/UNIT.md fixes them.
-Imports System.Globalization
-Imports System.IO
-Imports System.Text
-Imports System.Text.RegularExpressions
-Imports System.Threading
 
 ''' <summary>
 ''' A serial-port-like link to a unit. A reply is in the input buffer as soon as Write returns.

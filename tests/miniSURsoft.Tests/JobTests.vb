@@ -1,7 +1,3 @@
-Imports System.Globalization
-Imports System.IO
-Imports System.Reflection
-
 ''' <summary>One test a job of shared/JOBS.md, clicked through the main window.</summary>
 Public Class JobTests
 

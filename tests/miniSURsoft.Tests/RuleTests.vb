@@ -1,6 +1,3 @@
-Imports System.IO
-Imports System.Reflection
-
 ''' <summary>The rules, branches and error paths that the jobs rest on.</summary>
 Public Class RuleTests
 
