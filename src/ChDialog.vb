@@ -3,4 +3,8 @@
 ''' </summary>
 Public Class ChDialog
 
+    Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
+        ChNumericUpDown.Value = ShownValue(ChNumericUpDown)
+    End Sub
+
 End Class

@@ -3,4 +3,8 @@
 ''' </summary>
 Public Class FQTOLDialog
 
+    Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
+        FQTOLNumericUpDown.Value = ShownValue(FQTOLNumericUpDown)
+    End Sub
+
 End Class

@@ -3,4 +3,8 @@
 ''' </summary>
 Public Class GainDialog
 
+    Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
+        GainNumericUpDown.Value = ShownValue(GainNumericUpDown)
+    End Sub
+
 End Class

@@ -3,4 +3,8 @@
 ''' </summary>
 Public Class NumOfChDialog
 
+    Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
+        NumChNumericUpDown.Value = ShownValue(NumChNumericUpDown)
+    End Sub
+
 End Class

@@ -3,4 +3,8 @@
 ''' </summary>
 Public Class lTimeDialog
 
+    Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
+        LTNumericUpDown.Value = ShownValue(LTNumericUpDown)
+    End Sub
+
 End Class

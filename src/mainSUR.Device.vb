@@ -156,7 +156,7 @@ Partial Public Class mainSUR
     Private Sub ReadButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ReadButton.Click
         If SURstatus = "Connected" Then
             Try
-                Dim address As String = Hex(Int(AddressNumericUpDown.Value))
+                Dim address As String = Hex(Int(ShownValue(AddressNumericUpDown)))
                 If Len(address) = 1 Then address = "0" + address
                 Me.Cursor = Cursors.WaitCursor
                 Dim rxbuffer As String = ReadEE(address)
@@ -180,8 +180,8 @@ Partial Public Class mainSUR
     ''' </summary>
     Private Sub WriteButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles WriteButton.Click
         If SURstatus = "Connected" Then
-            Dim address As String = Hex(Int(AddressNumericUpDown.Value))
-            Dim txbuffer As String = Hex(Int(DataNumericUpDown.Value))
+            Dim address As String = Hex(Int(ShownValue(AddressNumericUpDown)))
+            Dim txbuffer As String = Hex(Int(ShownValue(DataNumericUpDown)))
             If Len(address) = 1 Then address = "0" + address
             If Len(txbuffer) = 1 Then txbuffer = "0" + txbuffer
             WriteEE(address, txbuffer)

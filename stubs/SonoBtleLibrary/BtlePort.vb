@@ -1,6 +1,6 @@
 ' Stand-in for the maker's SonoBtleLibrary and for the miniSURT receiver behind it, which can't be
 ' had here. BtlePort holds only the members that miniSURsoft calls; SimulatedUnit is the one unit in
-' reach and computes every reply from its own state, as shared/UNIT.md fixes them.
+' reach and computes every reply from its own state.
 
 ''' <summary>
 ''' A serial-port-like link to a unit. A reply is in the input buffer as soon as Write returns.

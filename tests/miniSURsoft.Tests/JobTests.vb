@@ -66,7 +66,7 @@ Public Class JobTests
         Assert.Equal(&H24, UnitByte(&H1B))
     End Sub
 
-    ''' <summary>Sets each channel's value through its label's dialog, preset with the unit's value.</summary>
+    ''' <summary>Types each channel's value, one key, into its label's dialog, preset with the unit's value.</summary>
     Private Sub SetsEachChannel(Of T As Form)(kind As String, offset As Integer, box As Func(Of T, NumericUpDown))
         StartForm()
         For ch As Integer = 0 To 4
@@ -78,13 +78,13 @@ Public Class JobTests
             Dim preset As Decimal = -1
             Answer(Sub(dialog As T)
                        preset = box(dialog).Value
-                       box(dialog).Value = 40 + ch
+                       box(dialog).Text = CStr(5 + ch)
                        Press(dialog, "OK")
                    End Sub)
             ClickOn(ChannelLabel(kind, ch))
             Assert.Equal(ch, preset)
-            Assert.Equal(40 + ch, UnitByte(offset + 3 * ch))
-            Assert.Equal(Str(40 + ch), ChannelLabel(kind, ch).Text)
+            Assert.Equal(5 + ch, UnitByte(offset + 3 * ch))
+            Assert.Equal(Str(5 + ch), ChannelLabel(kind, ch).Text)
         Next
     End Sub
 
@@ -107,7 +107,7 @@ Public Class JobTests
     Sub LastChannel()
         Dim form As mainSUR = Connected()
         Answer(Sub(dialog As NumOfChDialog)
-                   dialog.NumChNumericUpDown.Value = 9
+                   dialog.NumChNumericUpDown.Text = "9"
                    Press(dialog, "OK")
                End Sub)
         ClickOn(form.LastChLabel)
@@ -119,13 +119,13 @@ Public Class JobTests
     Sub FrequencyToleranceWritesOnOkOnly()
         Dim form As mainSUR = Connected()
         Answer(Sub(dialog As FQTOLDialog)
-                   dialog.FQTOLNumericUpDown.Value = 7
+                   dialog.FQTOLNumericUpDown.Text = "7"
                    Press(dialog, "Cancel")
                End Sub)
         ClickOn(form.FreqTolLabel)
         Assert.Equal(0, UnitByte(&H12))
         Answer(Sub(dialog As FQTOLDialog)
-                   dialog.FQTOLNumericUpDown.Value = 7
+                   dialog.FQTOLNumericUpDown.Text = "7"
                    Press(dialog, "OK")
                End Sub)
         ClickOn(form.FreqTolLabel)
@@ -153,15 +153,21 @@ Public Class JobTests
     <Fact>
     Sub ReadAndWriteOneByte()
         Dim form As mainSUR = Connected()
-        form.AddressNumericUpDown.Value = &H1C
-        form.DataNumericUpDown.Value = &H5A
+        form.AddressNumericUpDown.Text = "1c"
+        form.DataNumericUpDown.Text = "5a"
         form.WriteButton.PerformClick()
         Assert.Equal(&H5A, UnitByte(&H1C))
         Assert.Equal("1C:5A", form.SURoutputText.Text)
-        UnitSays("w1C33")
+        form.AddressNumericUpDown.Text = "9"
+        form.DataNumericUpDown.Text = "4"
+        form.WriteButton.PerformClick()
+        Assert.Equal(4, UnitByte(9))
+        Assert.Equal("09:04", form.SURoutputText.Text)
+        UnitSays("w0733")
+        form.AddressNumericUpDown.Text = "7"
         form.ReadButton.PerformClick()
         Assert.Equal(&H33, form.DataNumericUpDown.Value)
-        Assert.Equal("1C:33", form.SURoutputText.Text)
+        Assert.Equal("07:33", form.SURoutputText.Text)
     End Sub
 
     <Fact>

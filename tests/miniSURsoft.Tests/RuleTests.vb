@@ -45,7 +45,7 @@ Public Class RuleTests
     Sub LastChannelIsCappedAtF()
         Dim form As mainSUR = Connected()
         Answer(Sub(dialog As NumOfChDialog)
-                   dialog.NumChNumericUpDown.Value = 20
+                   dialog.NumChNumericUpDown.Text = "20"
                    Press(dialog, "OK")
                End Sub)
         ClickOn(form.LastChLabel)
