@@ -481,6 +481,7 @@ Partial Public Class mainSUR
                 Me.Refresh()
 
             Catch
+                MsgBox("Data Error")
             End Try
 
         Else

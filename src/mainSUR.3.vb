@@ -174,11 +174,17 @@ Partial Public Class mainSUR
             If MsgBox(tempString, MsgBoxStyle.YesNo, Title:="Clone") = MsgBoxResult.No Then Exit Sub
             SURoutputText.Text = ""
             ' Positions 6 and 7 of the upper row hold the version byte. The clone is refused
-            ' before any write unless it equals the connected unit's version.
-            If Convert.ToInt16(Mid(uTime, 6, 2), 16) <> SURversion Then   'get version number 
-                MsgBox("Version numbers do not match!")
+            ' before any write unless it equals the connected unit's version, or as an invalid
+            ' file when they are not hex.
+            Try
+                If Convert.ToInt16(Mid(uTime, 6, 2), 16) <> SURversion Then   'get version number 
+                    MsgBox("Version numbers do not match!")
+                    Exit Sub
+                End If
+            Catch ex As Exception
+                MsgBox("Invalid EEPROM image file")
                 Exit Sub
-            End If
+            End Try
 
             For k = 1 To 15
                 ' Each field is two hex digits followed by one separator, so fields sit three
@@ -417,6 +423,7 @@ Partial Public Class mainSUR
         Dim outFile As StreamWriter
         Dim recnum As Integer
         Dim sendStar As Boolean
+        Dim timeouts As Integer
 
         instring = ""
 
@@ -465,6 +472,7 @@ Partial Public Class mainSUR
 
             Catch ex As Exception
                 MsgBox("download error")
+                outFile.Close()
                 Exit Sub
             End Try
             '---------------------------------------------------------------------
@@ -472,11 +480,14 @@ Partial Public Class mainSUR
 
             Do
                 instring = ""   'clear instring
-                ' Each ReadLine waits at most one second. A timeout sets rcount to -1 and cancels
-                ' any pending "c" reply.
+                rcount = 0
+                ' Each ReadLine waits at most one second. A timeout sets rcount to -1 for this pass
+                ' and cancels any pending "c" reply; after ten in a row the link counts as lost and
+                ' the download ends with status Error.
                 serialPort.ReadTimeout = 1000
                 Try
                     instring = serialPort.ReadLine()
+                    timeouts = 0
                     ' A "*" line marks the end of a block. It is answered with "c", counted on the
                     ' progress bar, and never written to the file.
                     If InStr(instring, "*") > 0 Then  'have we reached the end of the buffer?
@@ -489,6 +500,11 @@ Partial Public Class mainSUR
                 Catch ex As Exception
                     rcount = -1
                     sendStar = False
+                    timeouts = timeouts + 1
+                    If timeouts = 10 Then
+                        SURstatus = "Error"
+                        atEnd = True
+                    End If
                 End Try
 
                 If rcount > -1 Then  'did we get a lf terminated string?

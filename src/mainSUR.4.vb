@@ -156,7 +156,10 @@ Partial Public Class mainSUR
                                 ElseIf lby = 1 Then
                                     Dim hexstr1 As String
                                     hexstr1 = Mid(line, 23, 4)
+                                    ' Both start over for each record, so a word from &HD400 to
+                                    ' &HDC00 gives ID 0 and a blank Telemetry column.
                                     telemetryind = 999
+                                    alarm = 0
                                     Telemetry = Convert.ToUInt32(hexstr1, 16)
                                     If Telemetry > &HDC00 Then
                                         ' Above &HDC00 the bits over the low nine extend the value

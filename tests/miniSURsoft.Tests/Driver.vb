@@ -138,6 +138,11 @@ Friend Module Driver
         GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, {EventArgs.Empty})
     End Sub
 
+    ''' <summary>The port that the main window talks to the unit on.</summary>
+    Friend Function ProgramPort() As BtlePort
+        Return GetType(mainSUR).GetProperty("serialPort", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(MainWindow)
+    End Function
+
     ''' <summary>What the unit answers to a command sent on a port of the test's own.</summary>
     Friend Function UnitSays(command As String) As String
         Dim port As New BtlePort With {.PortName = BtlePort.GetPortNames()(0)}

@@ -26,6 +26,68 @@ Public Class RuleTests
     End Sub
 
     <Fact>
+    Sub SrDownloadCarriesNoAlarmToTheNextRecord()
+        Dim form As mainSUR = Connected("SUR1234 v2.10 $35" & vbLf & "02081026121426314C00000A0300000006" & vbLf & "03084539121426314C0000D80000000009" & vbLf)
+        Dim csv As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+        Press("Yes")
+        ChooseFile(csv)
+        form.SRdownloadStripMenuItem.PerformClick()
+        Assert.Equal("SUR1234,3,08:45:39,12/14/26,76.0,1,0,,3,9", File.ReadAllLines(csv).Last())
+    End Sub
+
+    ''' <summary>
+    ''' Download Data to a new file; once the first group is in, the link gets its fault from
+    ''' lostLink, with the program's port and the input waiting on it. A download still running
+    ''' after 30 seconds is handed a "q" line, so a hang fails the test.
+    ''' </summary>
+    Private Function DownloadWith(lostLink As Action(Of BtlePort, Text.StringBuilder)) As String()
+        Dim form As mainSUR = MainWindow
+        Dim port As BtlePort = ProgramPort()
+        Dim input As Text.StringBuilder = GetType(BtlePort).GetField("input", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(port)
+        Dim firstGroup As Boolean = True
+        AddHandler form.ToolStripStatusSUR.TextChanged, Sub()
+                                                            If firstGroup AndAlso form.ToolStripStatusSUR.Text.StartsWith("downloaded") Then
+                                                                firstGroup = False
+                                                                lostLink(port, input)
+                                                            End If
+                                                        End Sub
+        Dim done As New Threading.ManualResetEvent(False)
+        Call New Threading.Thread(Sub()
+                                      If done.WaitOne(30000) Then Return
+                                      input.Append("q" & vbCrLf)
+                                      port.Open()
+                                  End Sub).Start()
+        Dim raw As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+        ChooseFile(raw)
+        form.DownloadStripMenuItem.PerformClick()
+        done.Set()
+        Return File.ReadAllLines(raw)
+    End Function
+
+    <Fact>
+    Sub DownloadDataWaitsOutAPause()
+        Dim form As mainSUR = Connected()
+        Dim raw As String() = DownloadWith(Sub(port, input)
+                                               Dim late As String = input.ToString()
+                                               input.Clear()
+                                               Call New Threading.Thread(Sub()
+                                                                             Threading.Thread.Sleep(1500)
+                                                                             input.Append(late)
+                                                                         End Sub).Start()
+                                           End Sub)
+        Assert.Equal(19, raw.Length)
+        Assert.Equal("Connected", form.ToolStripStatusSUR.Text)
+    End Sub
+
+    <Fact>
+    Sub DownloadDataEndsWhenTheLinkIsLost()
+        Dim form As mainSUR = Connected()
+        Dim raw As String() = DownloadWith(Sub(port, input) port.Close())
+        Assert.Equal(17, raw.Length)
+        Assert.Equal("Error", form.ToolStripStatusSUR.Text)
+    End Sub
+
+    <Fact>
     Sub CloneRefusesAnotherVersionAndAnotherFile()
         Dim form As mainSUR = Connected()
         Dim image As String = Path.GetTempFileName()
@@ -82,8 +144,7 @@ Public Class RuleTests
     <Fact>
     Sub LostLinkSetsError()
         Dim form As mainSUR = Connected()
-        Dim port As BtlePort = GetType(mainSUR).GetProperty("serialPort", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(form)
-        port.Close()
+        ProgramPort().Close()
         form.ReadButton.PerformClick()
         Assert.Equal("Error", form.ToolStripStatusSUR.Text)
         Assert.Equal("", form.SURoutputText.Text)
