@@ -7,30 +7,30 @@ Partial Public Class mainSUR
     Inherits System.Windows.Forms.Form
 
     Private Sub T3Label_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles T3Label.Click
-        Dim instring As String
-        Dim leftPad As String
+        Dim txbuffer As String
+        Dim rxbuffer As String
         ' Every device action is gated on SURstatus being "Connected".
         If SURstatus = "Connected" Then
             Try
                 lTimeDialog.LTNumericUpDown.Value = CDec(lTime(3))
                 lTimeDialog.ShowDialog()
                 If lTimeDialog.DialogResult = Windows.Forms.DialogResult.OK Then
-                    instring = Hex(Int(lTimeDialog.LTNumericUpDown.Value))
-                    If Len(instring) = 1 Then instring = "0" & instring
+                    txbuffer = Hex(Int(lTimeDialog.LTNumericUpDown.Value))
+                    If Len(txbuffer) = 1 Then txbuffer = "0" & txbuffer
                     Me.Cursor = Cursors.WaitCursor
                     ' Address "0c" is 12, matching EEimage(12). The dialog value must stay within
                     ' 0-255 so the padded hex text is exactly two digits.
-                    WriteEE("0c", instring) 'write low channel
+                    WriteEE("0c", txbuffer) 'write low channel
                     ' Each step goes ahead only while SURstatus is not "Error", so a failed write
                     ' is never followed by a read-back that overwrites the shown value.
                     If SURstatus <> "Error" Then
-                        leftPad = ReadEE("0c")   'read all eeprom and put into rxbuffer
-                        SURoutputText.Text = leftPad
+                        rxbuffer = ReadEE("0c")   'read all eeprom and put into rxbuffer
+                        SURoutputText.Text = rxbuffer
                         If SURstatus <> "Error" Then
                             ' The read-back line carries the stored byte as two hex digits at
                             ' positions 4 and 5. The label shows what the unit holds, not what was
                             ' typed.
-                            lTime(3) = Convert.ToInt16(Mid(leftPad, 4, 2), 16) 'covert hex to digital
+                            lTime(3) = Convert.ToInt16(Mid(rxbuffer, 4, 2), 16) 'covert hex to digital
                             EEimage(12) = lTime(3)
                             T3Label.Text = Str(lTime(3))
                         End If
@@ -47,23 +47,23 @@ Partial Public Class mainSUR
     End Sub
 
     Private Sub T4Label_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles T4Label.Click
-        Dim instring As String
-        Dim leftPad As String
+        Dim txbuffer As String
+        Dim rxbuffer As String
         If SURstatus = "Connected" Then
             Try
                 lTimeDialog.LTNumericUpDown.Value = CDec(lTime(4))
                 lTimeDialog.ShowDialog()
                 If lTimeDialog.DialogResult = Windows.Forms.DialogResult.OK Then
-                    instring = Hex(Int(lTimeDialog.LTNumericUpDown.Value))
-                    If Len(instring) = 1 Then instring = "0" & instring
+                    txbuffer = Hex(Int(lTimeDialog.LTNumericUpDown.Value))
+                    If Len(txbuffer) = 1 Then txbuffer = "0" & txbuffer
                     Me.Cursor = Cursors.WaitCursor
                     ' Address "0f" is 15, matching EEimage(15).
-                    WriteEE("0f", instring) 'write low channel
+                    WriteEE("0f", txbuffer) 'write low channel
                     If SURstatus <> "Error" Then
-                        leftPad = ReadEE("0f")   'read all eeprom and put into rxbuffer
-                        SURoutputText.Text = leftPad
+                        rxbuffer = ReadEE("0f")   'read all eeprom and put into rxbuffer
+                        SURoutputText.Text = rxbuffer
                         If SURstatus <> "Error" Then
-                            lTime(4) = Convert.ToInt16(Mid(leftPad, 4, 2), 16) 'covert hex to digital
+                            lTime(4) = Convert.ToInt16(Mid(rxbuffer, 4, 2), 16) 'covert hex to digital
                             EEimage(15) = lTime(4)
                             T4Label.Text = Str(lTime(4))
                         End If
@@ -80,27 +80,27 @@ Partial Public Class mainSUR
     End Sub
 
     Private Sub LastChLabel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LastChLabel.Click
-        Dim instring As String
-        Dim leftPad As String
+        Dim txbuffer As String
+        Dim rxbuffer As String
         Dim NumChDialog As New NumOfChDialog
         If SURstatus = "Connected" Then
             Try
                 NumChDialog.NumChNumericUpDown.Value = CDec(SURchannels)
                 NumChDialog.ShowDialog()
                 If NumChDialog.DialogResult = Windows.Forms.DialogResult.OK Then
-                    instring = Hex(Int(NumChDialog.NumChNumericUpDown.Value))
+                    txbuffer = Hex(Int(NumChDialog.NumChNumericUpDown.Value))
                     ' Only one hex digit is kept: a count of 16 or more gives two digits and is
                     ' replaced by "f", so the stored value tops out at 15. For example, 9 is sent
                     ' as "09", and 20 ("14") is sent as "0f".
-                    If Len(instring) > 1 Then instring = ("f")
-                    instring = "0" & instring
+                    If Len(txbuffer) > 1 Then txbuffer = ("f")
+                    txbuffer = "0" & txbuffer
                     Me.Cursor = Cursors.WaitCursor
-                    WriteEE(Hex(EE_CHANNELS), instring) 'write low channel
+                    WriteEE(Hex(EE_CHANNELS), txbuffer) 'write low channel
                     If SURstatus <> "Error" Then
-                        leftPad = ReadEE(Hex(EE_CHANNELS))   'read all eeprom and put into rxbuffer
-                        SURoutputText.Text = leftPad
+                        rxbuffer = ReadEE(Hex(EE_CHANNELS))   'read all eeprom and put into rxbuffer
+                        SURoutputText.Text = rxbuffer
                         If SURstatus <> "Error" Then
-                            SURchannels = Convert.ToInt16(Mid(leftPad, 4, 2), 16) 'covert hex to digital
+                            SURchannels = Convert.ToInt16(Mid(rxbuffer, 4, 2), 16) 'covert hex to digital
                             ' EEimage is indexed by the EEPROM address itself, so the local copy
                             ' stays in step with the byte just read back from the unit.
                             EEimage(EE_CHANNELS) = SURchannels

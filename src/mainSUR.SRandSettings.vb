@@ -10,10 +10,10 @@ Partial Public Class mainSUR
         Dim line = ""
         Dim FDline = ""
         Dim i, t As Integer
-        Dim burp As Boolean
+        Dim sendStar As Boolean
         Dim lby As Integer
-        Dim hexStr As String
-        Dim datota As String
+        Dim idStr As String
+        Dim telemetryStr As String
         Dim Telemetry As UInt32
         Dim telemetryind As UInt32
 
@@ -82,7 +82,7 @@ Partial Public Class mainSUR
 
 
             line = ""
-            burp = False
+            sendStar = False
             rcount = 0
             outf.WriteLine(headers)
             SURcommand("d")
@@ -96,17 +96,17 @@ Partial Public Class mainSUR
                     line = serialPort.ReadLine()
                     ' Any line holding "*" makes the loop send "c" back before the next read. A
                     ' line holding "q" ends the loop after this pass and is itself not written.
-                    If InStr(line, "*") > 0 Then burp = True
+                    If InStr(line, "*") > 0 Then sendStar = True
                     If InStr(line, "q") > 0 Then eof = True
                 Catch ex As Exception
                     rcount = -1
-                    burp = False
+                    sendStar = False
                 End Try
 
                 If rcount > -1 Then
-                    If burp Then
+                    If sendStar Then
                         serialPort.Write("c")
-                        burp = False
+                        sendStar = False
                     End If
                     line = Replace(line, vbLf, "")
                     line = Replace(line, vbCr, "")
@@ -147,12 +147,12 @@ Partial Public Class mainSUR
                                 ' and adding 65536 gives the unsigned 16-bit reading: "FFFF" gives
                                 ' -1, then 65535.
                                 If t < 0 Then t = 65536 + t
-                                hexStr = CStr(t)
-                                datota = ""
-                                datota = ""
+                                idStr = CStr(t)
+                                telemetryStr = ""
+                                telemetryStr = ""
                                 If lby = 7 Then
-                                    hexStr = ""
-                                    datota = Val("&h" & Mid(line, 25, 2))
+                                    idStr = ""
+                                    telemetryStr = Val("&h" & Mid(line, 25, 2))
                                 ElseIf lby = 1 Then
                                     Dim hexstr1 As String
                                     hexstr1 = Mid(line, 23, 4)
@@ -176,30 +176,30 @@ Partial Public Class mainSUR
 
 
                                     End If
-                                    hexStr = alarm
+                                    idStr = alarm
                                     If telemetryind = 999 Then
-                                        datota = ""
+                                        telemetryStr = ""
                                     Else
-                                        datota = telemetryind
+                                        telemetryStr = telemetryind
                                     End If
 
 
                                 ElseIf lby = 6 Then
                                     ' Type 6 splits two bytes: 23-24 go to Telemetry and 25-26 go
                                     ' to ID.
-                                    datota = Val("&h" & Mid(line, 23, 2))
-                                    hexStr = Val("&h" & Mid(line, 25, 2))
+                                    telemetryStr = Val("&h" & Mid(line, 23, 2))
+                                    idStr = Val("&h" & Mid(line, 25, 2))
                                 ElseIf lby = 3 Then
-                                    datota = Val("&h" & Mid(line, 19, 4))
+                                    telemetryStr = Val("&h" & Mid(line, 19, 4))
                                     t = Val("&h" & Mid(line, 23, 4))
 
                                     If t < 0 Then t = 65536 + t
-                                    hexStr = CStr(t)
+                                    idStr = CStr(t)
                                 ElseIf lby = 0 Then
                                     ' Type 0 writes the byte at 21-22 less 60: &H64 (100) is
                                     ' written as 40.
-                                    datota = Val("&h" & Mid(line, 21, 2)) - 60
-                                    hexStr = CStr(Val("&h" & Mid(line, 23, 4)))
+                                    telemetryStr = Val("&h" & Mid(line, 21, 2)) - 60
+                                    idStr = CStr(Val("&h" & Mid(line, 23, 4)))
 
                                 End If
                                 gainstr = ""
@@ -210,11 +210,11 @@ Partial Public Class mainSUR
 
                                 End If
 
-                                ' hexStr goes in the ID column, datota in the Telemetry column,
+                                ' idStr goes in the ID column, telemetryStr in the Telemetry column,
                                 ' and character 15 under Gain.
-                                nline = nline & hexStr
+                                nline = nline & idStr
 
-                                nline = nline & "," & datota & ","
+                                nline = nline & "," & telemetryStr & ","
                                 nline = nline & Mid(line, 15, 1)
                                 If swID = "$35" Then
                                     nline = nline & "," & gainstr

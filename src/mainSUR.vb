@@ -120,7 +120,7 @@ Partial Public Class mainSUR
     Public StudyPath As String        ' default path for data files
     Dim oldEEmap As Boolean = True   ' EEprom mapping version
     Dim isMiniSURT As Boolean = False
-    Dim SR2ingore As Boolean = False          ' ignore SR2
+    Dim SR2ignore As Boolean = False          ' ignore SR2
     Dim SR4ignore As Boolean = False          ' ignore SR4
     Dim SR6ignore As Boolean = False          ' ignore SR6
     Dim SR8ignore As Boolean = False          ' ignore SR8
