@@ -513,7 +513,7 @@ Partial Public Class mainSUR
                         sendStar = False
                     End If
                     instring = Replace(instring, vbLf, "")
-                    instring = Replace(instring, Chr(13), "")
+                    instring = Replace(instring, vbCr, "")
 
                     Try
                         ' After CR and LF are stripped, lines of zero or one character are

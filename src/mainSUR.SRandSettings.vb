@@ -284,10 +284,10 @@ Partial Public Class mainSUR
 
                 Cursor = Cursors.WaitCursor
 
-                WriteEE("12", hexStr)
+                WriteEE(Hex(EE_FQTOL), hexStr)
 
                 If SURstatus <> "Error" Then
-                    hexStr = ReadEE("12")
+                    hexStr = ReadEE(Hex(EE_FQTOL))
                     SURoutputText.Text = hexStr
                     If SURstatus <> "Error" Then
 
@@ -320,12 +320,12 @@ Partial Public Class mainSUR
 
             ' The box's bit is cleared, then set again only when the box is unchecked. With
             ' SURignore &H20, unchecking SR2 writes &H24 (32 + 4).
-            ignore = SURignore - (SURignore And 4)
+            ignore = SURignore - (SURignore And bSR2)
             If SURstatus <> "Connected" Then
                 MsgBox("'Connect' miniSURT before proceding")
                 Exit Sub
             End If
-            If Not CB_SR2.Checked Then ignore = ignore + 4
+            If Not CB_SR2.Checked Then ignore = ignore + bSR2
 
             Try
                 hexStr = Hex(ignore)
@@ -334,18 +334,17 @@ Partial Public Class mainSUR
                 If Len(hexStr) = 1 Then hexStr = "0" & hexStr
 
                 Cursor = Cursors.WaitCursor
-                WriteEE("1B", hexStr)
+                WriteEE(Hex(EE_IGNOR), hexStr)
 
                 If SURstatus <> "Error" Then
-                    hexStr = ReadEE("1B")
+                    hexStr = ReadEE(Hex(EE_IGNOR))
                     SURoutputText.Text = hexStr
                     If SURstatus <> "Error" Then
 
                         ' The state kept is what the receiver reports back, not what was sent, and
-                        ' characters 4-5 of the ReadEE reply hold the byte. EEimage index 27
-                        ' equals the address &H1B.
+                        ' characters 4-5 of the ReadEE reply hold the byte.
                         SURignore = Convert.ToInt16(Mid(hexStr, 4, 2), 16)
-                        EEimage(27) = SURignore
+                        EEimage(EE_IGNOR) = SURignore
                     End If
                 End If
                 Cursor = Cursors.Default
@@ -364,12 +363,12 @@ Partial Public Class mainSUR
 
             Dim ignore As Int16
 
-            ignore = SURignore - (SURignore And 16)
+            ignore = SURignore - (SURignore And bSR6)
             If SURstatus <> "Connected" Then
                 MsgBox("'Connect' miniSURT before proceding")
                 Exit Sub
             End If
-            If Not CB_SR6.Checked Then ignore = ignore + 16
+            If Not CB_SR6.Checked Then ignore = ignore + bSR6
 
             Try
                 hexStr = Hex(ignore)
@@ -377,15 +376,15 @@ Partial Public Class mainSUR
                 If Len(hexStr) = 1 Then hexStr = "0" & hexStr
 
                 Cursor = Cursors.WaitCursor
-                WriteEE("1B", hexStr)
+                WriteEE(Hex(EE_IGNOR), hexStr)
 
                 If SURstatus <> "Error" Then
-                    hexStr = ReadEE("1B")
+                    hexStr = ReadEE(Hex(EE_IGNOR))
                     SURoutputText.Text = hexStr
                     If SURstatus <> "Error" Then
 
                         SURignore = Convert.ToInt16(Mid(hexStr, 4, 2), 16)
-                        EEimage(27) = SURignore
+                        EEimage(EE_IGNOR) = SURignore
                     End If
                 End If
                 Cursor = Cursors.Default
@@ -403,12 +402,12 @@ Partial Public Class mainSUR
 
             Dim ignore As Int16
 
-            ignore = SURignore - (SURignore And 32)
+            ignore = SURignore - (SURignore And bSR8)
             If SURstatus <> "Connected" Then
                 MsgBox("'Connect' miniSURT before proceding")
                 Exit Sub
             End If
-            If Not CB_SR8.Checked Then ignore = ignore + 32
+            If Not CB_SR8.Checked Then ignore = ignore + bSR8
 
             Try
                 hexStr = Hex(ignore)
@@ -416,15 +415,15 @@ Partial Public Class mainSUR
                 If Len(hexStr) = 1 Then hexStr = "0" & hexStr
 
                 Cursor = Cursors.WaitCursor
-                WriteEE("1B", hexStr)
+                WriteEE(Hex(EE_IGNOR), hexStr)
 
                 If SURstatus <> "Error" Then
-                    hexStr = ReadEE("1B")
+                    hexStr = ReadEE(Hex(EE_IGNOR))
                     SURoutputText.Text = hexStr
                     If SURstatus <> "Error" Then
 
                         SURignore = Convert.ToInt16(Mid(hexStr, 4, 2), 16)
-                        EEimage(27) = SURignore
+                        EEimage(EE_IGNOR) = SURignore
                     End If
                 End If
                 Cursor = Cursors.Default
@@ -442,12 +441,12 @@ Partial Public Class mainSUR
 
             Dim ignore As Int16
 
-            ignore = SURignore - (SURignore And 64)
+            ignore = SURignore - (SURignore And bOPX)
             If SURstatus <> "Connected" Then
                 MsgBox("'Connect' miniSURT before proceding")
                 Exit Sub
             End If
-            If Not CB_OPx.Checked Then ignore = ignore + 64
+            If Not CB_OPx.Checked Then ignore = ignore + bOPX
 
             Try
                 hexStr = Hex(ignore)
@@ -455,15 +454,15 @@ Partial Public Class mainSUR
                 If Len(hexStr) = 1 Then hexStr = "0" & hexStr
 
                 Cursor = Cursors.WaitCursor
-                WriteEE("1B", hexStr)
+                WriteEE(Hex(EE_IGNOR), hexStr)
 
                 If SURstatus <> "Error" Then
-                    hexStr = ReadEE("1B")
+                    hexStr = ReadEE(Hex(EE_IGNOR))
                     SURoutputText.Text = hexStr
                     If SURstatus <> "Error" Then
 
                         SURignore = Convert.ToInt16(Mid(hexStr, 4, 2), 16)
-                        EEimage(27) = SURignore
+                        EEimage(EE_IGNOR) = SURignore
                     End If
                 End If
                 Cursor = Cursors.Default
@@ -481,12 +480,12 @@ Partial Public Class mainSUR
 
             Dim ignore As Int16
 
-            ignore = SURignore - (SURignore And 1)
+            ignore = SURignore - (SURignore And bACT)
             If SURstatus <> "Connected" Then
                 MsgBox("'Connect' miniSURT before proceding")
                 Exit Sub
             End If
-            If Not CB_ACT.Checked Then ignore = ignore + &H1S
+            If Not CB_ACT.Checked Then ignore = ignore + bACT
 
             Try
                 hexStr = Hex(ignore)
@@ -494,15 +493,15 @@ Partial Public Class mainSUR
                 If Len(hexStr) = 1 Then hexStr = "0" & hexStr
 
                 Cursor = Cursors.WaitCursor
-                WriteEE("1B", hexStr)
+                WriteEE(Hex(EE_IGNOR), hexStr)
 
                 If SURstatus <> "Error" Then
-                    hexStr = ReadEE("1B")
+                    hexStr = ReadEE(Hex(EE_IGNOR))
                     SURoutputText.Text = hexStr
                     If SURstatus <> "Error" Then
 
                         SURignore = Convert.ToInt16(Mid(hexStr, 4, 2), 16)
-                        EEimage(27) = SURignore
+                        EEimage(EE_IGNOR) = SURignore
                     End If
                 End If
                 Cursor = Cursors.Default
