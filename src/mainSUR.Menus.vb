@@ -12,7 +12,7 @@ Partial Public Class mainSUR
         ' Every device action is gated on SURstatus being "Connected".
         If SURstatus = "Connected" Then
             Try
-                lTimeDialog.LTNumericUpDown.Value = CDec(lTime(3))
+                lTimeDialog.LTNumericUpDown.Value = lTime(3)
                 lTimeDialog.ShowDialog()
                 If lTimeDialog.DialogResult = Windows.Forms.DialogResult.OK Then
                     txbuffer = Hex(Int(lTimeDialog.LTNumericUpDown.Value))
@@ -51,7 +51,7 @@ Partial Public Class mainSUR
         Dim rxbuffer As String
         If SURstatus = "Connected" Then
             Try
-                lTimeDialog.LTNumericUpDown.Value = CDec(lTime(4))
+                lTimeDialog.LTNumericUpDown.Value = lTime(4)
                 lTimeDialog.ShowDialog()
                 If lTimeDialog.DialogResult = Windows.Forms.DialogResult.OK Then
                     txbuffer = Hex(Int(lTimeDialog.LTNumericUpDown.Value))
@@ -85,7 +85,7 @@ Partial Public Class mainSUR
         Dim NumChDialog As New NumOfChDialog
         If SURstatus = "Connected" Then
             Try
-                NumChDialog.NumChNumericUpDown.Value = CDec(SURchannels)
+                NumChDialog.NumChNumericUpDown.Value = SURchannels
                 NumChDialog.ShowDialog()
                 If NumChDialog.DialogResult = Windows.Forms.DialogResult.OK Then
                     txbuffer = Hex(Int(NumChDialog.NumChNumericUpDown.Value))
@@ -315,8 +315,6 @@ Partial Public Class mainSUR
         Dim mon As String
         Dim dayStr As String
         Dim yea As String
-        Dim timeString As String
-        Dim retVal As Short
 
         If SURstatus = "Connected" Then
             PCdatetime = Date.Now   'put PC time into datetime variable
@@ -342,14 +340,12 @@ Partial Public Class mainSUR
             If Len(sec) = 1 Then sec = "0" & sec    'complete string
             '---------------------------------------------------------------------
 
-            timeString = hourStr + min + sec + mon + dayStr + yea
-
             Me.Cursor = Cursors.WaitCursor
             ' Every field is two digits. For example, 09:05:03 on 7 March 2024 is sent as "09",
             ' "05", "03", "03", "07", "24".
             WriteTime(hourStr, min, sec, mon, dayStr, yea)
             Me.Cursor = Cursors.Default
-            retVal = MsgBox("Time set to " & PCdatetime & ".", , "Set Time")
+            MsgBox("Time set to " & PCdatetime & ".", , "Set Time")
         Else
             MsgBox("'Connect' miniSURT before proceding")
         End If
@@ -363,8 +359,6 @@ Partial Public Class mainSUR
         Dim mon As String
         Dim dayStr As String
         Dim yea As String
-        Dim timeString As String
-        Dim retVal As Short
         If SURstatus = "Connected" Then
             ' UtcNow sets the unit's clock to UTC instead of the PC's local time. The confirmation
             ' shows that UTC value.
@@ -389,12 +383,10 @@ Partial Public Class mainSUR
             sec = LTrim(Str(PCdatetime.Second))      'seconds string
             If Len(sec) = 1 Then sec = "0" & sec    'complete string
 
-            timeString = hourStr + min + sec + mon + dayStr + yea
-
             Me.Cursor = Cursors.WaitCursor
             WriteTime(hourStr, min, sec, mon, dayStr, yea)
             Me.Cursor = Cursors.Default
-            retVal = MsgBox("Time set to " & PCdatetime & ".", , "Set Time")
+            MsgBox("Time set to " & PCdatetime & ".", , "Set Time")
         Else
             MsgBox("'Connect' miniSURT before proceding")
         End If
@@ -554,7 +546,7 @@ Partial Public Class mainSUR
             ' which also aborts.
             retVal = InputBox("Are you Sure? If so, type YES", "About to Erase SUR Memory")
             If retVal <> "YES" Then
-                retVal = MsgBox("Memory Erase Failed:  You must type 'YES' in capital letters")
+                MsgBox("Memory Erase Failed:  You must type 'YES' in capital letters")
                 Exit Sub
             End If
             Try

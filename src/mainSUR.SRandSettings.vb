@@ -149,7 +149,6 @@ Partial Public Class mainSUR
                                 If t < 0 Then t = 65536 + t
                                 idStr = CStr(t)
                                 telemetryStr = ""
-                                telemetryStr = ""
                                 If lby = 7 Then
                                     idStr = ""
                                     telemetryStr = Val("&h" & Mid(line, 25, 2))
