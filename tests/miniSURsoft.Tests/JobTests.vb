@@ -1,4 +1,4 @@
-''' <summary>One test a job of shared/JOBS.md, clicked through the main window.</summary>
+''' <summary>One test for each of the program's tasks, clicked through the main window.</summary>
 Public Class JobTests
 
     ''' <summary>The rows that Save EE image writes for the unit as it is now.</summary>
